@@ -53,11 +53,13 @@ Public Class Form1Tests
 
     Private Function Pixels(ByVal color As Color) As Integer
         Dim frame As Bitmap = form.BackgroundImage
+        Dim count As Integer = 0
         For x As Integer = 0 To frame.Width - 1 Step 2
             For y As Integer = 0 To frame.Height - 1 Step 2
-                If frame.GetPixel(x, y).ToArgb() = color.ToArgb() Then Pixels += 1
+                If frame.GetPixel(x, y).ToArgb() = color.ToArgb() Then count += 1
             Next
         Next
+        Return count
     End Function
 
     Private Function Legend() As PictureBox()
