@@ -27,6 +27,7 @@ Public Class Form1Tests
     Public Sub Dispose() Implements IDisposable.Dispose
         form.Timer1.Enabled = False
         form.Dispose()
+        Application.DoEvents() ' lets the window go before the next test looks for one
         File.Delete(dataFile)
     End Sub
 

@@ -13,7 +13,7 @@ Public Class ProgramTests
     Public Sub Program_OpensForm1AndCtrlQClosesIt()
         Using program As Process = Process.Start(New ProcessStartInfo("mono", "WindowsApplication1.exe") With {.UseShellExecute = False, .WorkingDirectory = AppDomain.CurrentDomain.BaseDirectory})
             Try
-                Dim window As String = Xdotool("search --sync --name ""Virtual Forest Explorer""").Split(vbLf)(0)
+                Dim window As String = Xdotool("search --sync --onlyvisible --name ""Virtual Forest Explorer""").Split(vbLf)(0)
                 Assert.NotEqual("", window)
                 ' The window may be mapped before it takes keys, so Ctrl+Q is pressed until it ends.
                 For attempt As Integer = 1 To 10

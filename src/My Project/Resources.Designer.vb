@@ -17,7 +17,10 @@ Namespace My.Resources
         End Property
 
         Private Function GetImage(ByVal name As String) As System.Drawing.Bitmap
-            Return New System.Drawing.Bitmap(New System.IO.MemoryStream(CType(ResourceManager.GetObject(name), Byte())))
+            ' A copy: under Mono a bitmap still read from its stream does not paint in a PictureBox.
+            Using stream As New System.IO.MemoryStream(CType(ResourceManager.GetObject(name), Byte())), image As New System.Drawing.Bitmap(stream)
+                Return New System.Drawing.Bitmap(image)
+            End Using
         End Function
 
         Friend ReadOnly Property PFT00() As System.Drawing.Bitmap
