@@ -78,7 +78,8 @@ Public Class Form1
     ' マテリアル
     Public mat_floor As Material
     ''' <summary>
-    ''' Crown material per plant type; index 0 is used for type 0.
+    ''' Crown material per plant type; index 0 is used for type 0 and, as in the legend, for types
+    ''' above 14.
     ''' </summary>
     Public mat_crown(14) As Material
     Public mat_bole As Material
@@ -216,7 +217,7 @@ Public Class Form1
 
         '色設定
         Dim i As Integer
-        For i = 1 To PFT_NoMax
+        For i = 1 To UBound(mat_crown)
             mat_crown(i).Ambient = Color.FromArgb(0, 0, 0)
             mat_crown(i).Specular = Color.FromArgb(255, 255, 255)
             mat_crown(i).SpecularSharpness = 100
@@ -326,7 +327,7 @@ Public Class Form1
             For i = Start_no(year) To Start_no(year) + Tree_NoMax(year) - 1
                 D3DDevice.Transform.World = loc_crown(i)
                 ' Material changes per tree because crowns are coloured by plant type.
-                D3DDevice.Material = mat_crown(pft(i))
+                D3DDevice.Material = mat_crown(If(pft(i) > UBound(mat_crown), 0, pft(i)))
                 mesh_crown(i).DrawSubset(0)
             Next
 
@@ -353,7 +354,7 @@ Public Class Form1
 
     Private Sub TrackBar1_Scroll(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TrackBar1.Scroll
         ' The slider's range is 1 to Year_max after file_read, so year always indexes a loaded
-        ' year.
+        ' year; once an empty file was read it starts at 0, a year with no trees.
         year = TrackBar1.Value
         Label_year.Text = year
         flag_year = True
@@ -422,8 +423,8 @@ Public Class Form1
             .FilterIndex = 2    '"テキストファイル(*.txt)"を選択状態にする
         End With
         If OpenFileDialog1.ShowDialog() = DialogResult.OK Then
-            ' The comparison is case-sensitive, so a name ending in ".TXT" is rejected here.
-            If Path.GetExtension(OpenFileDialog1.FileName) <> ".txt" Then
+            ' Compared in lower case, so a name ending in ".TXT" is accepted too.
+            If LCase(Path.GetExtension(OpenFileDialog1.FileName)) <> ".txt" Then
                 MessageBox.Show("Specify text file!", "Error")
             Else
                 Call file_read()
@@ -456,6 +457,8 @@ Public Class Form1
                 If PFT_OnOff(j) = True Then
                     no_max = no_max + 1
                     Me.Controls.Remove(legend(no_max))
+                    legend(no_max).Image.Dispose()
+                    legend(no_max).Dispose()
                 End If
             Next
         End If
@@ -592,7 +595,8 @@ Public Class Form1
 
 
         '* -----------------------取り込んだデータの年別インデックスの作成-----------------
-        Start_no(1) = 1
+        ' An empty file, or one whose first year passes Count_max, gives no years at all.
+        If Year_max > 0 Then Start_no(1) = 1
         For year = 2 To Year_max
             ' Example: counts 3, 0, 4 give starts 1, 4, 4; the empty year shares the next year's
             ' start.

@@ -122,6 +122,10 @@ Public Class Form1Tests
         Redraw()
         Assert.Equal(0, Pixels(Color.Yellow))
         Assert.True(Pixels(Color.Maroon) > 0, "the plant type 1 crowns of year 1")
+
+        ReadFile({"1", "5,5,5,5,3,2,0.4,1,20"})
+        Redraw()
+        Assert.True(Pixels(Color.Silver) > 0, "a plant type above 14 in the type 0 colour")
     End Sub
 
     <Fact>
