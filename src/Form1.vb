@@ -442,7 +442,7 @@ Public Class Form1
         ' Text is decoded as Shift-JIS.
         Dim sr As New StreamReader(OpenFileDialog1.FileName, System.Text.Encoding.GetEncoding("Shift-JIS"))
         Dim buf() As String
-        Dim h_max, d, h2, s, x_loc, y_loc, crown_x, crown_y, crown_h As Single
+        Dim xy_max, crown_radius, bole_radius, bole_length, x_loc, y_loc, crown_x, crown_y, crown_h As Single
         '*--------- 複数目使用する場合の準備 ----------------------------
         Dim no_max As Integer
         Dim i, j As Integer
@@ -469,7 +469,7 @@ Public Class Form1
         ' year is reused here as the count of year blocks read so far, and no_max as the running
         ' total of trees.
         no_max = 0
-        h_max = 0
+        xy_max = 0
 
         'ダブルループはもっと減らすように改善
         'ダブルループとなっているのは時系列数（year）と1年ごとの樹木の数の変化が可能なため
@@ -510,26 +510,27 @@ Public Class Form1
                         y_loc = buf(1)  '幹のYの位置
                         crown_x = buf(2)    '樹冠のXの位置
                         crown_y = buf(3)    '樹冠のYの位置
-                        s = buf(4)      '幹の長さ
+                        bole_length = buf(4)      '幹の長さ
                         crown_h = buf(5)    '樹冠の高さ
                         ' The file gives the trunk diameter; Mesh.Cylinder takes a radius.
-                        h2 = CSng(buf(6)) / 2   '幹の半径
-                        d = buf(7)      'クラウド半径
+                        bole_radius = CSng(buf(6)) / 2   '幹の半径
+                        crown_radius = buf(7)      'クラウド半径
                         pft(i) = CSng(buf(8)) 'PFTタイプ数
 
                         ' 樹冠のメッシュを円柱（チューブ）
                         mesh_crown(i) =
-                        Mesh.Cylinder(D3DDevice, d, d, crown_h, 20, 1)
+                        Mesh.Cylinder(D3DDevice, crown_radius, crown_radius, crown_h, 20, 1)
                         ' 幹のメッシュ作成
                         mesh_bole(i) =
-                        Mesh.Cylinder(D3DDevice, h2, h2, s, 20, 1)
+                        Mesh.Cylinder(D3DDevice, bole_radius, bole_radius, bole_length, 20, 1)
 
                         'locはtranslateだけなので、回転をしていないためxyzの順で並んでいてよい
-                        loc_crown(i).Translate(crown_x, crown_y, -s - crown_h / 2)
+                        loc_crown(i).Translate(crown_x, crown_y, -bole_length - crown_h / 2)
                         ' Cylinders are built along z and centred on the origin, so the trunk is
-                        ' shifted to span z 0 to -s and the crown to span -s to -s-crown_h,
-                        ' sitting on top of the trunk in this scene's -z-up frame.
-                        loc_bole(i).Translate(x_loc, y_loc, -s / 2)
+                        ' shifted to span z 0 to -bole_length and the crown to span -bole_length
+                        ' to -bole_length-crown_h, sitting on top of the trunk in this scene's
+                        ' -z-up frame.
+                        loc_bole(i).Translate(x_loc, y_loc, -bole_length / 2)
 
                         ' 全てのデータの中で、最大のPFTを箱
 
@@ -540,19 +541,19 @@ Public Class Form1
                         End If
 
                         ' 座標の最大値を記録する
-                        If x_loc > h_max Then
-                            ' h_max ends as the largest x or y of any trunk or crown; it starts at
+                        If x_loc > xy_max Then
+                            ' xy_max ends as the largest x or y of any trunk or crown; it starts at
                             ' 0, so negative coordinates never lower it.
-                            h_max = x_loc
+                            xy_max = x_loc
                         End If
-                        If y_loc > h_max Then
-                            h_max = y_loc
+                        If y_loc > xy_max Then
+                            xy_max = y_loc
                         End If
-                        If crown_x > h_max Then
-                            h_max = crown_x
+                        If crown_x > xy_max Then
+                            xy_max = crown_x
                         End If
-                        If crown_y > h_max Then
-                            h_max = crown_y
+                        If crown_y > xy_max Then
+                            xy_max = crown_y
                         End If
                     Next
 
@@ -568,8 +569,8 @@ Public Class Form1
 
         ' シミュレーション領域の横幅サイズの設定
         '小数点１の切り上げ、内部かんは30固定値、ステップ１ｍ
-        Side_length = Int(h_max * 10.0) / 10
-        ' Int(h_max*10)/10 truncates to one decimal and assignment to the Integer field rounds;
+        Side_length = Int(xy_max * 10.0) / 10
+        ' Int(xy_max*10)/10 truncates to one decimal and assignment to the Integer field rounds;
         ' e.g. 47.86 gives 47.8 and then 48. Smaller stands are widened to 30.
         If Side_length <= 30 Then
             Side_length = 30
