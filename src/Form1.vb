@@ -581,7 +581,7 @@ Public Class Form1
         ' Distance range is half to all of 3*Side_length+110; for Side_length 48 that is 127 to
         ' 254, starting at 254.
         VScrollBar1.Minimum = VScrollBar1.Maximum / 2
-        VScrollBar1.Value = Side_length * 3 + 110
+        VScrollBar1.Value = VScrollBar1.Maximum
         camera_distance = VScrollBar1.Value
 
         '地面のデータ設定(面積，中央の座標，幹のズレ）
